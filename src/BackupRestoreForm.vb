@@ -369,7 +369,7 @@ Partial Public Class BackupRestoreForm
             ' When there is no member ID, the restore path always runs, whatever tab is selected.
             If jp.pelrora.LabelPrintClient.Z01I01V01.Configuration.SystemContext.ComMemberID Is Nothing Then Tab = Tab_Status.Tab02Selected
             If Tab = Tab_Status.Tab01Selected Then
-                Return Biz.BizCommon.BackUpDatabase(fnc.GetCondition())
+                If Not Biz.BizCommon.BackUpDatabase(fnc.GetCondition()) Then Return False
 
             ElseIf Tab = Tab_Status.Tab02Selected Then 'リストア
 
