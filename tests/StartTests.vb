@@ -18,6 +18,8 @@ Public Class StartTests
         SetUp(1)
         Using form As BackupRestoreForm = OpenForm()
             Assert.Equal({"TabPage2"}, form.MainTab.TabPages.Cast(Of TabPage).Select(Function(page) page.Name))
+            Assert.True(form.TabPage2.CanFocus)
+            Assert.False(form.TabPage1.CanFocus)
         End Using
     End Sub
 

@@ -100,13 +100,22 @@ Namespace Controls
         Inherits GroupBox
     End Class
 
-    ''' <summary>タブコントロール</summary>
+    ''' <summary>タブコントロール。取り除いたタブページは隠し、選択中のタブページを表示します。</summary>
     Public Class TabControlEx
         Inherits TabControl
 
         Public Property Group As Short
         Public Property GuideText As String
         Public Property Value As String
+
+        Protected Overrides Sub OnControlRemoved(ByVal e As ControlEventArgs)
+            MyBase.OnControlRemoved(e)
+            If Not e.Control.Visible Then Return
+            e.Control.Visible = False
+            Dim index As Integer = SelectedIndex
+            SelectedIndex = -1
+            SelectedIndex = index
+        End Sub
 
     End Class
 
