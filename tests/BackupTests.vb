@@ -6,16 +6,6 @@ Public Class BackupTests
 
     Private ReadOnly ZipName As String = Today.ToString("yyyyMMdd") & "_" & Environment.MachineName
 
-    ''' <summary>Presses the button with the folder typed in and returns the messages shown.</summary>
-    Private Function BackUp(ByVal folder As String, Optional ByRef lastBackup As String = Nothing) As List(Of String)
-        Using form As BackupRestoreForm = OpenForm(), answerer As New DialogAnswerer
-            form.txtFolder.Text = folder
-            form.btnJikou.PerformClick()
-            lastBackup = form.lblDateTime.Text
-            Return answerer.Messages
-        End Using
-    End Function
-
     ''' <summary>Extracts one entry of the zip and reads its users back.</summary>
     Private Function UsersIn(ByVal zip As String, ByVal entry As String) As DataTable
         Dim file As String = Path.Combine(NewFolder(), entry)

@@ -8,10 +8,7 @@ Public Class RestoreTests
     ''' <summary>Backs up through the screen into a new folder and returns the zip.</summary>
     Private Function BackUp() As String
         Dim folder As String = NewFolder()
-        Using form As BackupRestoreForm = OpenForm(), answerer As New DialogAnswerer
-            form.txtFolder.Text = folder
-            form.btnJikou.PerformClick()
-        End Using
+        TestSetup.BackUp(folder)
         Return Path.Combine(folder, BackupName & ".zip")
     End Function
 

@@ -55,6 +55,16 @@ Friend Module TestSetup
         Return form
     End Function
 
+    ''' <summary>Presses すぐにバックアップを実行 with the folder typed in; returns the messages shown.</summary>
+    Friend Function BackUp(ByVal folder As String, Optional ByRef lastBackup As String = Nothing) As List(Of String)
+        Using form As BackupRestoreScreens.BackupRestoreForm = OpenForm(), answerer As New DialogAnswerer
+            form.txtFolder.Text = folder
+            form.btnJikou.PerformClick()
+            lastBackup = form.lblDateTime.Text
+            Return answerer.Messages
+        End Using
+    End Function
+
     Friend Function Field(ByVal target As Object, ByVal name As String) As FieldInfo
         Dim type As Type = target.GetType()
         Do Until type.GetField(name, BindingFlags.NonPublic Or BindingFlags.Instance) IsNot Nothing
