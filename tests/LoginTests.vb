@@ -73,14 +73,16 @@ Public Class LoginTests
     End Sub
 
     <Fact>
-    Public Sub ApplyWithScheduleAndNoFolderSavesNothing()
+    Public Sub ApplyWithScheduleAndNoFolderOrCancelledSavesNothing()
         Dim database As String = SetUp(0)
         Menu.Login({"U01", "山田"})
-        Using form As BackupRestoreForm = OpenForm(), answerer As New DialogAnswerer
+        Using form As BackupRestoreForm = OpenForm(), answerer As New DialogAnswerer With {.Answer = DialogResult.Cancel}
             form.chkSystemEndBackup.Checked = True
             form.txtFolder.Text = " "
             form.btnLogin.PerformClick()
-            Assert.Equal({"出力先フォルダは必須です。"}, answerer.Messages)
+            form.txtFolder.Text = AppFolder
+            form.btnLogin.PerformClick()
+            Assert.Equal({"出力先フォルダは必須です。", "バックアップの設定を適用します。よろしいですか？"}, answerer.Messages)
         End Using
         Assert.Equal(0, Saved(database).Rows.Count)
     End Sub
