@@ -67,10 +67,12 @@ Friend Module TestSetup
 
     Friend Function Field(ByVal target As Object, ByVal name As String) As FieldInfo
         Dim type As Type = target.GetType()
-        Do Until type.GetField(name, BindingFlags.NonPublic Or BindingFlags.Instance) IsNot Nothing
+        Dim found As FieldInfo = Nothing
+        Do While found Is Nothing
+            found = type.GetField(name, BindingFlags.NonPublic Or BindingFlags.Instance)
             type = type.BaseType
         Loop
-        Return type.GetField(name, BindingFlags.NonPublic Or BindingFlags.Instance)
+        Return found
     End Function
 
 End Module

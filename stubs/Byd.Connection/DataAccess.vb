@@ -96,11 +96,12 @@ Public Class DataAccess
         Return connection
     End Function
 
-    ''' <summary>Runs a statement of the stand-in itself; @-parameters take the values in order.</summary>
+    ''' <summary>Runs a statement of the stand-in itself; its @-parameters take the values in order.</summary>
     Private Function Execute(ByVal sql As String, ByVal ParamArray values() As Object) As Integer
+        Dim names As MatchCollection = Regex.Matches(sql, "@\w+")
         Using query As New PreparedQuery(New SqliteCommand(sql, m_Sqlite))
-            For Each match As Match In Regex.Matches(sql, "@\w+")
-                If query.ParameterCount < values.Length Then query.AddParameter(match.Value, values(query.ParameterCount))
+            For index As Integer = 0 To values.Length - 1
+                query.AddParameter(names(index).Value, values(index))
             Next
             Return query.ExecuteNoQuery()
         End Using

@@ -10,12 +10,6 @@ Public Class PreparedQuery
         m_Command = command
     End Sub
 
-    Public ReadOnly Property ParameterCount As Integer
-        Get
-            Return m_Command.Parameters.Count
-        End Get
-    End Property
-
     ''' <summary>Gives the value of the @name parameter; Nothing is stored as NULL.</summary>
     Public Sub AddParameter(ByVal name As String, ByVal value As Object)
         m_Command.Parameters.Add(New SqliteParameter(name, If(value, DBNull.Value)))
