@@ -31,14 +31,18 @@ Public Class RestoreTests
         Assert.Equal({zip}, Directory.GetFiles(Path.GetDirectoryName(zip)))
     End Sub
 
-    <Fact>
-    Public Sub MdbRestoreOfAnotherPcsDatabaseResetsItsPcCode()
+    ''' <summary>A chosen labelprint.accdb keeps its PC code only when it is this PC's, logged in or not.</summary>
+    <Theory>
+    <InlineData(False, True)>
+    <InlineData(False, False)>
+    <InlineData(True, False)>
+    Public Sub MdbRestoreOfAnotherPcsDatabaseResetsItsPcCode(ByVal ownPc As Boolean, ByVal login As Boolean)
         Dim database As String = SetUp(0)
         Dim chosen As String = Path.Combine(NewFolder(), "labelprint.accdb")
         File.Copy(database, chosen)
-        Sql(chosen, "UPDATE T070MemberDic SET pc_discrm_cd = 'PC99'")
-        RestoreMessages(chosen)
-        Assert.Equal(DBNull.Value, Sql(database, "SELECT pc_discrm_cd FROM T070MemberDic").Rows(0)(0))
+        If Not ownPc Then Sql(chosen, "UPDATE T070MemberDic SET pc_discrm_cd = 'PC99'")
+        RestoreMessages(chosen, login)
+        Assert.Equal(If(ownPc, "PC01", CObj(DBNull.Value)), Sql(database, "SELECT pc_discrm_cd FROM T070MemberDic").Rows(0)(0))
         Assert.True(File.Exists(chosen))
     End Sub
 

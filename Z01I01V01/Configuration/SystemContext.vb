@@ -14,8 +14,12 @@ Namespace Configuration
         Public Shared Property LoginUserID As String
         Public Shared Property LoginUserNM As String
 
-        ''' <summary>この端末の会員辞書（有効な行がなければ空）</summary>
-        Public Shared Property MemberDic As New Entity.T070MemberDic
+        ''' <summary>この端末の会員辞書。読むたびに、そのときの会員・PCで取得します（有効な行がなければ空）。</summary>
+        Public Shared ReadOnly Property MemberDic As Entity.T070MemberDic
+            Get
+                Return Entity.T070MemberDic.FindValid()
+            End Get
+        End Property
 
         ''' <summary>設定値。設定するとデータベース接続もその設定に切り替わります。</summary>
         Public Shared Property SysInfo As SystemInfo
@@ -61,11 +65,11 @@ Namespace Configuration
             Return info
         End Function
 
-        ''' <summary>設定を読み込み、データベースに接続して会員辞書を取得します。できなければ False。</summary>
+        ''' <summary>設定を読み込み、データベースに接続して会員辞書を読めることを確かめます。できなければ False。</summary>
         Public Shared Function Initialize() As Boolean
             Try
                 SysInfo = GetSettings("Configuration\Settings.XML")
-                MemberDic = Entity.T070MemberDic.FindValid()
+                Entity.T070MemberDic.FindValid()
                 Return True
             Catch ex As Exception
                 Utility.WriteErrLog.WriteErrLog(ex, False)
