@@ -98,25 +98,26 @@ Public Class BackupRestoreFunctions
 
             Try
                 If (prc.Start() = True) Then
+                    ' The output is read while waiting, so a command that writes more than the
+                    ' pipe holds is not blocked.
+                    Dim output As Task(Of String) = prc.StandardOutput.ReadToEndAsync()
                     '終了するまで待機する
                     If (argSeconds = 0) Then
                         prc.WaitForExit()
-                    Else
-                        ' WaitForExit(Integer) counts milliseconds, so argSeconds = 5 waits at
-                        ' most 5 ms.
-                        prc.WaitForExit(argSeconds)
+                        stdOut = output.Result
+                    ElseIf output.Wait(argSeconds * 1000) Then
+                        ' The output is returned only when it ends within argSeconds seconds.
+                        stdOut = output.Result
                     End If
-                    ' ReadToEnd blocks until the command closes its output, even after a
-                    ' timed-out wait.
-                    stdOut = prc.StandardOutput.ReadToEnd()
                 End If
             Catch ex As Exception
             End Try
+            prc.Dispose()
 
         End If
 
-        ' Returns "" when the process fails to start or any exception occurs, because the
-        ' Catch block discards the error.
+        ' Returns "" when the process fails to start, its output does not end in time, or any
+        ' exception occurs, because the Catch block discards the error.
         Return stdOut
 
     End Function

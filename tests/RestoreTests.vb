@@ -114,6 +114,9 @@ Public Class RestoreTests
             Dim functions As New BackupRestoreFunctions(form)
             Assert.Equal("hello" & vbLf, functions.Execute("echo hello", 0))
             Assert.Equal("", functions.Execute("", 0))
+            Dim large As Task(Of String) = Task.Run(Function() functions.Execute("seq 20000", 0))
+            Assert.True(large.Wait(30000))
+            Assert.EndsWith(vbLf & "20000" & vbLf, large.Result)
         End Using
     End Sub
 
