@@ -426,6 +426,7 @@ Partial Public Class BackupRestoreForm
                             Catch ex As Exception
                                 If 100 <= nWaitCnt Then
                                     Utility.WriteErrLog.WriteErrLog(ex, False)
+                                    c1z.Close()
                                     Throw ex
                                 End If
                                 nWaitCnt += 1
@@ -440,8 +441,7 @@ Partial Public Class BackupRestoreForm
                     ' file, where the zip entry was extracted.
                     strFileName = System.IO.Path.Combine(fileinfo.DirectoryName, fileinfo.Name.Replace(fileinfo.Extension, ".bak"))
                     If strFileName <> String.Empty Then
-                        ' A True result from RestoreDatabase is treated as failure here.
-                        If service.RestoreDatabase(strFileName) Then
+                        If Not service.RestoreDatabase(strFileName) Then
                             MessageBox.Show("処理失敗しました。", "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
                             Return False
                         End If
@@ -500,6 +500,8 @@ Partial Public Class BackupRestoreForm
                         Dim exLink As New Exception(strMsg)
                         Utility.WriteErrLog.WriteErrLog(exLink, False)
                         Throw exLink
+                    Finally
+                        If Not LINK_DB_process Is Nothing Then LINK_DB_process.Dispose()
                     End Try
 
                 End If

@@ -208,10 +208,14 @@ Public Class BackupRestoreService
         Dim listPath As String = CType(frm.txtListBFolder, TextBox).Text.Trim
         Dim filePath As String = CType(frm.txtListBdmpPath, TextBox).Text.Trim
 
-        ' Only the output folder is checked here. The dump path goes into the script as typed.
+        ' Both boxes are required; the dump path then goes into the script as typed.
         If listPath = String.Empty Then
             'メッセージエリアにE0742019001(「入力フォルダは必須です。」)を表示する。
             MessageBox.Show(MessageManger.GetMessage("E0742019001", "出力先フォルダ"), "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Exit Sub
+        End If
+        If filePath = String.Empty Then
+            MessageBox.Show(MessageManger.GetMessage("E0742019001", "サーバー端末の入力元ファイル"), "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Exit Sub
         End If
 
@@ -241,7 +245,8 @@ Public Class BackupRestoreService
     Public Function RestoreDatabase(ByVal argFilename As String) As Boolean
         ' Works only on the database server host. After confirmation it writes restore.bat
         ' next to the exe and closes the client programs. One of those programs starts the
-        ' script as it is killed.
+        ' script as it is killed. Returns True once the programs are closed, False when the
+        ' restore is refused, cancelled or fails.
         Try
             '端末名
             Dim strComputerName As String = String.Empty
@@ -325,7 +330,7 @@ Public Class BackupRestoreService
                 'まず既存データベースのデタッチ
                 '@『DB再構築手順』-1
                 RestoreText = "osql -S " + SystemContext.SysInfo.SqlServerDataSource + _
-                " -U " + strSqlServerUserID + " -P " + strSqlServerPasswd + _
+                " -U " + strSqlServerUserID + _
                 " -Q " + """USE tempdb " + _
               "EXEC sp_detach_db '" + strSqlServerCatalog + "'" + _
                 " RESTORE DATABASE " + strSqlServerCatalog + _
@@ -340,25 +345,25 @@ Public Class BackupRestoreService
                 ' + 1. It stamps conp_ymd with the date the script is written, not the date it
                 ' runs.
                 AddText1 = "osql -S " + SystemContext.SysInfo.SqlServerDataSource + _
-                 " -U " + strSqlServerUserID + " -P " + strSqlServerPasswd + _
+                 " -U " + strSqlServerUserID + _
                  " -d " + strSqlServerCatalog + _
                  " -Q " + """EXEC sp_dbcmptlevel LabelPrint, 100""" + " >> " + SQLtextName + """"
 
                 'シーケンスの調整（INSERT、UPDATE）  Table: dbo.T070TsuisekiNo column: TsuisekiNoNow
                 AddText2 = "osql -S " + SystemContext.SysInfo.SqlServerDataSource + _
-                 " -U " + strSqlServerUserID + " -P " + strSqlServerPasswd + _
+                 " -U " + strSqlServerUserID + _
                  " -d " + strSqlServerCatalog + _
                  " -Q " + """update T070TsuisekiNo set tsuiseki_no_now = cast(" & "TsuisekiNoTo" & " AS NUMERIC) + 1 " & _
                   " ,conp_ymd = '" + Now.ToString("yyyyMMdd") + "'""" & _
                   " >> " + SQLtextName + """"
                 ' Reuses ResetVerInfSql, so that text must stay free of double quotes.
                 AddText3 = "osql -S " + SystemContext.SysInfo.SqlServerDataSource + _
-                 " -U " + strSqlServerUserID + " -P " + strSqlServerPasswd + _
+                 " -U " + strSqlServerUserID + _
                  " -d " + strSqlServerCatalog + _
                  " -Q " + """" + ResetVerInfSql() + """" + _
                   " >> " + SQLtextName + """"
                 AddText4 = "osql -S " + SystemContext.SysInfo.SqlServerDataSource + _
-                 " -U " + strSqlServerUserID + " -P " + strSqlServerPasswd + _
+                 " -U " + strSqlServerUserID + _
                  " -d " + strSqlServerCatalog + _
                  " -Q " + """" + T070MemberDic.ResetPcHanbetsuCDSQL + _
                  """ >> " + SQLtextName + """"
@@ -385,6 +390,9 @@ Public Class BackupRestoreService
                 strmw.Write(AddText4 + vbNewLine)
                 strmw.Write("del """ + sqlFileName.Trim + """")
                 strmw.Close()
+                ' osql takes the password from OSQLPASSWORD, which the started script inherits,
+                ' so it is not written into the file.
+                Environment.SetEnvironmentVariable("OSQLPASSWORD", strSqlServerPasswd)
 
                 Dim apath As String = String.Empty
                 Dim Processes() As System.Diagnostics.Process
@@ -401,11 +409,11 @@ Public Class BackupRestoreService
                 Dim fis() As FileInfo = di.GetFiles()
                 Dim fiw As FileInfo
                 For Each fiw In fis
-                    ' Names containing EXE after the first character are joined without
-                    ' separators, e.g. A.EXE and B.EXE give A.EXEB.EXE. A process matches when
-                    ' its name is a substring of this text.
+                    ' Names containing EXE after the first character are joined with |, e.g.
+                    ' A.EXE and B.EXE give |A.EXE|B.EXE. A process matches when its name
+                    ' plus .EXE stands between two | in this text.
                     If fiw.Name.ToUpper.IndexOf("EXE") > 0 Then
-                        strExeAppIDName = strExeAppIDName & fiw.Name.ToUpper
+                        strExeAppIDName = strExeAppIDName & "|" & fiw.Name.ToUpper
                     End If
                 Next
 
@@ -440,7 +448,7 @@ Public Class BackupRestoreService
                     End If
 
                     For Each Process In Processes
-                        If strExeAppIDName.IndexOf(Process.ProcessName.ToUpper) <> -1 AndAlso _
+                        If (strExeAppIDName & "|").IndexOf("|" & Process.ProcessName.ToUpper & ".EXE|") <> -1 AndAlso _
                             Process.ProcessName.ToUpper.IndexOf(strOriginalLogo) = -1 Then
                             CurrentLoopIndex = CurrentLoopIndex + 1
 
@@ -476,19 +484,22 @@ Public Class BackupRestoreService
                     Next
 
                 Loop While CurrentLoopIndex > 0
+                Return True
             Else
                 'restoreをあきらめて終了
                 MessageBox.Show("データリカバリーを中止します。", "確認", MessageBoxButtons.OK, MessageBoxIcon.Information)
             End If
         Catch ex As Exception
-            Return True
+            Utility.WriteErrLog.WriteErrLog(ex, False)
+            Return False
         End Try
 
     End Function
 
     ''' <summary>
     ''' Writes the same restore steps to argFilename, without the wait, the backup delete or the
-    ''' closing of programs. The backup path comes from the form's dump-path box as typed.
+    ''' closing of programs. The backup path comes from the form's dump-path box as typed. The
+    ''' script first asks for the password into OSQLPASSWORD, where osql reads it.
     ''' </summary>
     Public Function RestoreDatabase2(ByVal argFilename As String) As Boolean
 
@@ -549,7 +560,7 @@ Public Class BackupRestoreService
         'まず既存データベースのデタッチ
         '@『DB再構築手順』-1
         RestoreText = "osql -S " + SystemContext.SysInfo.SqlServerDataSource + _
-        " -U " + strSqlServerUserID + " -P " + strSqlServerPasswd + _
+        " -U " + strSqlServerUserID + _
         " -Q " + """USE tempdb " + _
       "EXEC sp_detach_db '" + strSqlServerCatalog + "'" + _
         " RESTORE DATABASE " + strSqlServerCatalog + _
@@ -559,30 +570,31 @@ Public Class BackupRestoreService
         "', REPLACE " + """ >> " + SQLtextName + """"
 
         AddText1 = "osql -S " + SystemContext.SysInfo.SqlServerDataSource + _
-         " -U " + strSqlServerUserID + " -P " + strSqlServerPasswd + _
+         " -U " + strSqlServerUserID + _
          " -d " + strSqlServerCatalog + _
          " -Q " + """EXEC sp_dbcmptlevel LabelPrint, 100""" + " >> " + SQLtextName + """"
 
         'シーケンスの調整（INSERT、UPDATE）  Table: dbo.T070TsuisekiNo column: TsuisekiNoNow
         AddText2 = "osql -S " + SystemContext.SysInfo.SqlServerDataSource + _
-         " -U " + strSqlServerUserID + " -P " + strSqlServerPasswd + _
+         " -U " + strSqlServerUserID + _
          " -d " + strSqlServerCatalog + _
          " -Q " + """update T070TsuisekiNo set tsuiseki_no_now = cast(" & "TsuisekiNoTo" & " AS NUMERIC) + 1 " & _
           " ,conp_ymd = '" + Now.ToString("yyyyMMdd") + "'""" & _
           " >> " + SQLtextName + """"
         AddText3 = "osql -S " + SystemContext.SysInfo.SqlServerDataSource + _
-         " -U " + strSqlServerUserID + " -P " + strSqlServerPasswd + _
+         " -U " + strSqlServerUserID + _
          " -d " + strSqlServerCatalog + _
          " -Q " + """" + ResetVerInfSql() + """" + _
           " >> " + SQLtextName + """"
         AddText4 = "osql -S " + SystemContext.SysInfo.SqlServerDataSource + _
-         " -U " + strSqlServerUserID + " -P " + strSqlServerPasswd + _
+         " -U " + strSqlServerUserID + _
          " -d " + strSqlServerCatalog + _
          " -Q " + """" + T070MemberDic.ResetPcHanbetsuCDSQL + _
          """ >> " + SQLtextName + """"
 
         ' Overwrites argFilename, using code page 932 as RestoreDatabase does.
         Dim strmw As New StreamWriter(argFilename, False, System.Text.Encoding.GetEncoding(932))
+        strmw.Write("set /p OSQLPASSWORD=" + strSqlServerUserID + "のパスワード: " + vbNewLine)
         strmw.Write("net start MSSQL$LABELPRINT" + vbNewLine)
         strmw.Write(RestoreText + vbNewLine)
         strmw.Write(AddText1 + vbNewLine)

@@ -67,7 +67,10 @@ Public Class RestoreTests
         SetUp(1, "::1\LABELPRINT")
         Menu.Login({"U01", "山田"})
         Dim zip As String = BackUp()
-        Assert.StartsWith("この端末ではリストア処理は出来ません。", RestoreMessages(zip, False))
+        Dim result As Tuple(Of Integer, String) = ChildProcess.Restore(zip, False)
+        Assert.Equal(3, result.Item1)
+        Assert.StartsWith("この端末ではリストア処理は出来ません。", result.Item2)
+        Assert.EndsWith("処理失敗しました。" & Environment.NewLine, result.Item2)
         Assert.Equal({zip}, Directory.GetFiles(Path.GetDirectoryName(zip)))
     End Sub
 
@@ -86,6 +89,7 @@ Public Class RestoreTests
                         "', MOVE N'LabelPrint_log' TO '" & Path.Combine(server, "LabelPrint_log.ldf") & "'", text)
         Assert.Contains("-d LabelPrint -Q """ & Entity.T070MemberDic.ResetPcHanbetsuCDSQL & """", text)
         Assert.EndsWith("del """ & bak & """", text)
+        Assert.DoesNotContain(" -P ", text)
     End Sub
 
     <Fact>
@@ -95,16 +99,20 @@ Public Class RestoreTests
         Dim folder As String = NewFolder()
         Using form As BackupRestoreForm = OpenForm(), answerer As New DialogAnswerer
             form.MainTab.SelectedIndex = 1
-            form.txtListBdmpPath.Text = "D:\backup\20261201_PC.bak"
             form.btnLogin.PerformClick()
+            form.txtListBFolder.Text = folder
+            form.btnLogin.PerformClick()
+            Assert.Empty(Directory.GetFiles(folder))
+            form.txtListBdmpPath.Text = "D:\backup\20261201_PC.bak"
             form.txtListBFolder.Text = Path.Combine(folder, "missing")
             form.btnLogin.PerformClick()
             form.txtListBFolder.Text = folder
             form.btnLogin.PerformClick()
-            Assert.Equal({"出力先フォルダは必須です。", "出力先フォルダが存在しません。", "データベースバックアップ／リストアが完了しました。"}, answerer.Messages)
+            Assert.Equal({"出力先フォルダは必須です。", "サーバー端末の入力元ファイルは必須です。", "出力先フォルダが存在しません。", "データベースバックアップ／リストアが完了しました。"}, answerer.Messages)
         End Using
         Dim text As String = File.ReadAllText(Path.Combine(folder, "RESTORE" & Today.ToString("yyMMdd") & ".bat"), System.Text.Encoding.GetEncoding(932))
         Assert.Contains("FROM DISK = 'D:\backup\20261201_PC.bak' WITH MOVE N'LabelPrint' TO '" & Path.Combine(Byd.Connection.DataAccess.ServerFolder, "LabelPrint.mdf"), text)
+        Assert.DoesNotContain(" -P ", text)
     End Sub
 
     <Fact>
