@@ -12,9 +12,9 @@ Public Class RestoreTests
         Return Path.Combine(folder, BackupName & ".zip")
     End Function
 
-    Private Function RestoreMessages(ByVal file As String, Optional ByVal login As Boolean = True) As String
+    Private Function RestoreMessages(ByVal file As String, Optional ByVal login As Boolean = True, Optional ByVal exitCode As Integer = 0) As String
         Dim result As Tuple(Of Integer, String) = ChildProcess.Restore(file, login)
-        Assert.Equal(0, result.Item1)
+        Assert.Equal(exitCode, result.Item1)
         Return result.Item2
     End Function
 
@@ -67,10 +67,9 @@ Public Class RestoreTests
         SetUp(1, "::1\LABELPRINT")
         Menu.Login({"U01", "山田"})
         Dim zip As String = BackUp()
-        Dim result As Tuple(Of Integer, String) = ChildProcess.Restore(zip, False)
-        Assert.Equal(3, result.Item1)
-        Assert.StartsWith("この端末ではリストア処理は出来ません。", result.Item2)
-        Assert.EndsWith("処理失敗しました。" & Environment.NewLine, result.Item2)
+        Dim messages As String = RestoreMessages(zip, False, 3)
+        Assert.StartsWith("この端末ではリストア処理は出来ません。", messages)
+        Assert.EndsWith("処理失敗しました。" & Environment.NewLine, messages)
         Assert.Equal({zip}, Directory.GetFiles(Path.GetDirectoryName(zip)))
     End Sub
 
