@@ -95,7 +95,7 @@ Public Class BackupRestoreService
     Public Function GetDBConnectionMeOnly() As Connection_Status
 
         Dim sts As Connection_Status
-        Dim dt As New DataTable
+        Dim dt As DataTable
 
         ' Stays CheckError when the table has no rows, so an empty result is never reported as
         ' MeOnly or MenuOnly.
@@ -158,7 +158,6 @@ Public Class BackupRestoreService
     ''' <remarks></remarks>
     Public Sub ResetVerInf()
 
-        Dim dt As New DataTable
         Dim query As PreparedQuery = Nothing
 
         Try
@@ -205,8 +204,8 @@ Public Class BackupRestoreService
     ''' <remarks></remarks>
     Public Sub ListBProcess()
 
-        Dim listPath As String = CType(frm.txtListBFolder, TextBox).Text.Trim
-        Dim filePath As String = CType(frm.txtListBdmpPath, TextBox).Text.Trim
+        Dim listPath As String = frm.txtListBFolder.Text.Trim
+        Dim filePath As String = frm.txtListBdmpPath.Text.Trim
 
         ' Both boxes are required; the dump path then goes into the script as typed.
         If listPath = String.Empty Then
@@ -229,7 +228,7 @@ Public Class BackupRestoreService
                 Exit Sub
             End If
             ' データベースのバックアップファイルの作成
-            Me.RestoreDatabase2(listPath + "\RESTORE" + Now.ToString("yyMMdd") + ".bat")
+            Me.WriteRestoreBatchFile(listPath + "\RESTORE" + Now.ToString("yyMMdd") + ".bat")
             'メッセージエリアにI0742010214(「データベースバックアップ ／リストアが完了しました。」)を表示する。
             MessageBox.Show(MessageManger.GetMessage("I0742010214", "データベースバックアップ／リストア"), "情報", MessageBoxButtons.OK, MessageBoxIcon.Information)
         Catch ex As Exception
@@ -249,8 +248,7 @@ Public Class BackupRestoreService
         ' restore is refused, cancelled or fails.
         Try
             '端末名
-            Dim strComputerName As String = String.Empty
-            strComputerName = SystemInformation.ComputerName
+            Dim strComputerName As String = SystemInformation.ComputerName
             Dim fi As New FileInfo(argFilename)
 
             Dim sqlFileName As String = argFilename
@@ -280,7 +278,6 @@ Public Class BackupRestoreService
             Dim OwnIPAddress As IPAddress = OwnIPHostEntry.AddressList(0)
 
             Dim SqlServerName As String = ""
-            Dim strSqlServerDataSource As String = String.Empty
             Dim strSqlServerUserID As String = String.Empty
             Dim strSqlServerPasswd As String = String.Empty
             Dim strSqlServerCatalog As String = String.Empty
@@ -296,8 +293,6 @@ Public Class BackupRestoreService
             instancePosition = SqlServerName.IndexOf("\")
             If instancePosition <> -1 Then
                 SqlServerName = SqlServerName.Substring(0, instancePosition)
-            Else
-                SqlServerName = SqlServerName
             End If
 
             Dim DatabaseIPHostEntry As IPHostEntry = Dns.GetHostEntry(SqlServerName)
@@ -353,7 +348,7 @@ Public Class BackupRestoreService
                 AddText2 = "osql -S " + SystemContext.SysInfo.SqlServerDataSource + _
                  " -U " + strSqlServerUserID + _
                  " -d " + strSqlServerCatalog + _
-                 " -Q " + """update T070TsuisekiNo set tsuiseki_no_now = cast(" & "TsuisekiNoTo" & " AS NUMERIC) + 1 " & _
+                 " -Q " + """update T070TsuisekiNo set tsuiseki_no_now = cast(TsuisekiNoTo AS NUMERIC) + 1 " & _
                   " ,conp_ymd = '" + Now.ToString("yyyyMMdd") + "'""" & _
                   " >> " + SQLtextName + """"
                 ' Reuses ResetVerInfSql, so that text must stay free of double quotes.
@@ -376,7 +371,7 @@ Public Class BackupRestoreService
                     File.Delete(RestoreBatFileName)
                 End If
 
-                ' Code page 932 (Shift_JIS) holds the Japanese echo text. RestoreDatabase2
+                ' Code page 932 (Shift_JIS) holds the Japanese echo text. WriteRestoreBatchFile
                 ' uses the same encoding.
                 Dim strmw As New StreamWriter(RestoreBatFileName, False, System.Text.Encoding.GetEncoding(932))
                 ' Waits five seconds before starting the instance and restoring. The last line
@@ -394,9 +389,7 @@ Public Class BackupRestoreService
                 ' so it is not written into the file.
                 Environment.SetEnvironmentVariable("OSQLPASSWORD", strSqlServerPasswd)
 
-                Dim apath As String = String.Empty
                 Dim Processes() As System.Diagnostics.Process
-                Dim strAppIDName As String = ""
                 '自分のアプリも含めてEXE一覧を自アプリディレクトリから取得する
                 Dim strExeAppIDName As String = ""
 
@@ -405,7 +398,7 @@ Public Class BackupRestoreService
                     di.Create()
                 End If
 
-                '7. 直下のフォルダから「FileInfo」オブジェクトの配列を取得する。
+                '直下のフォルダから「FileInfo」オブジェクトの配列を取得する。
                 Dim fis() As FileInfo = di.GetFiles()
                 Dim fiw As FileInfo
                 For Each fiw In fis
@@ -417,7 +410,7 @@ Public Class BackupRestoreService
                     End If
                 Next
 
-                Dim CurrentLoopIndex As Integer
+                Dim MatchingProcessCount As Integer
                 'アプリ本体が終了するまで繰り返し
 
                 Do
@@ -427,37 +420,37 @@ Public Class BackupRestoreService
 
                     ' Each pass counts the matching processes. The loop ends on the first pass
                     ' that finds none.
-                    CurrentLoopIndex = 0
+                    MatchingProcessCount = 0
 
                     ' ループ処理
                     '各プロセスそれぞれに対する処理
                     Dim Process As System.Diagnostics.Process
                     ' With the " " defaults, every process name without a space passes the
-                    ' exclusion test. Without a member ID, one constant is closed together
-                    ' with the batch start. With a member ID, that constant is left running
-                    ' and the other one is closed instead.
-                    Dim strCloseLogo As String = " "
-                    Dim strOriginalLogo As String = " "
+                    ' exclusion test. Without a member ID, this screen is closed together
+                    ' with the batch start. With a member ID, this screen is left running
+                    ' and the menu is closed instead.
+                    Dim strCloseProcessName As String = " "
+                    Dim strKeepProcessName As String = " "
 
                     '終了対象画面の制御
                     If SystemContext.ComMemberID Is Nothing Then
-                        strCloseLogo = "420107B01P01V01"
+                        strCloseProcessName = BackupRestoreForm.FORM_ID
                     Else
-                        strOriginalLogo = "420107B01P01V01"
-                        strCloseLogo = "420107K01P01V01"
+                        strKeepProcessName = BackupRestoreForm.FORM_ID
+                        strCloseProcessName = "420107K01P01V01"
                     End If
 
                     For Each Process In Processes
                         If (strExeAppIDName & "|").IndexOf("|" & Process.ProcessName.ToUpper & ".EXE|") <> -1 AndAlso _
-                            Process.ProcessName.ToUpper.IndexOf(strOriginalLogo) = -1 Then
-                            CurrentLoopIndex = CurrentLoopIndex + 1
+                            Process.ProcessName.ToUpper.IndexOf(strKeepProcessName) = -1 Then
+                            MatchingProcessCount = MatchingProcessCount + 1
 
                             'アプリを落とす
                             Try
                                 ' Shell does not wait, so the script keeps running after this
                                 ' process is killed. It is started once for each matching
                                 ' process on each pass.
-                                If Process.ProcessName.ToUpper.IndexOf(strCloseLogo) <> -1 Then
+                                If Process.ProcessName.ToUpper.IndexOf(strCloseProcessName) <> -1 Then
 
                                     Shell(RestoreBatFileName, AppWinStyle.MinimizedFocus) '起動
                                     Process.Kill()
@@ -483,7 +476,7 @@ Public Class BackupRestoreService
 
                     Next
 
-                Loop While CurrentLoopIndex > 0
+                Loop While MatchingProcessCount > 0
                 Return True
             Else
                 'restoreをあきらめて終了
@@ -501,15 +494,9 @@ Public Class BackupRestoreService
     ''' closing of programs. The backup path comes from the form's dump-path box as typed. The
     ''' script first asks for the password into OSQLPASSWORD, where osql reads it.
     ''' </summary>
-    Public Function RestoreDatabase2(ByVal argFilename As String) As Boolean
+    Public Function WriteRestoreBatchFile(ByVal argFilename As String) As Boolean
 
         ' データベースのバックアップファイルの作成
-        Dim ConnectDbPoint As Integer = 0
-        Dim connectString As String = ""
-        Dim dao As DataAccess = DataAccess.GetInstance
-        connectString = dao.Connection.ConnectionString
-        Dim result() As String = connectString.Split(";"c)
-
         Dim RestoreText, AddText1, AddText2, AddText3, AddText4, SqlServerDBPath As String
         Dim strSqlServerCatalog, strSqlServerPasswd, strSqlServerUserID As String
         Dim strSqlServerDataSource, SQLtextName As String
@@ -541,12 +528,8 @@ Public Class BackupRestoreService
 
         If instancePosition <> -1 Then
             strSqlServerDataSource = strSqlServerDataSource.Substring(0, instancePosition)
-        Else
-            strSqlServerDataSource = strSqlServerDataSource
         End If
 
-        Dim AddText6 As String
-        AddText6 = ""
         Dim dbpath As String
         dbpath = ""
         Dim dbLogPath As String
@@ -564,7 +547,7 @@ Public Class BackupRestoreService
         " -Q " + """USE tempdb " + _
       "EXEC sp_detach_db '" + strSqlServerCatalog + "'" + _
         " RESTORE DATABASE " + strSqlServerCatalog + _
-        " FROM DISK = '" + DirectCast(frm.txtListBdmpPath, TextBox).Text.Trim.Replace("'", "''") + _
+        " FROM DISK = '" + frm.txtListBdmpPath.Text.Trim.Replace("'", "''") + _
                 "' WITH MOVE N'LabelPrint' TO '" + dbpath + _
                 "', MOVE N'LabelPrint_log' TO '" + dbLogPath + _
         "', REPLACE " + """ >> " + SQLtextName + """"
@@ -578,7 +561,7 @@ Public Class BackupRestoreService
         AddText2 = "osql -S " + SystemContext.SysInfo.SqlServerDataSource + _
          " -U " + strSqlServerUserID + _
          " -d " + strSqlServerCatalog + _
-         " -Q " + """update T070TsuisekiNo set tsuiseki_no_now = cast(" & "TsuisekiNoTo" & " AS NUMERIC) + 1 " & _
+         " -Q " + """update T070TsuisekiNo set tsuiseki_no_now = cast(TsuisekiNoTo AS NUMERIC) + 1 " & _
           " ,conp_ymd = '" + Now.ToString("yyyyMMdd") + "'""" & _
           " >> " + SQLtextName + """"
         AddText3 = "osql -S " + SystemContext.SysInfo.SqlServerDataSource + _
