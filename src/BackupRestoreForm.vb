@@ -102,8 +102,6 @@ Partial Public Class BackupRestoreForm
         Else
             Dim strServer As String = String.Empty
             Dim strKbn As String = String.Empty
-            strServer = String.Empty
-            strKbn = String.Empty
             ' With no member ID this machine counts as the server, and the backup tab is removed.
             If Configuration.SystemContext.ComMemberID Is Nothing Then
                 strServer = Configuration.SystemContext.MachineId
@@ -304,8 +302,7 @@ Partial Public Class BackupRestoreForm
                 ' connection is closed only for a non-empty member ID.
                 If Not Configuration.SystemContext.ComMemberID = Nothing Then
                     '生きているDBがあれば関連切断する
-                    Dim iis As DataAccess = DataAccess.GetInstance
-                    iis.Close()
+                    DataAccess.GetInstance.Close()
                 End If
                 '表示名称
                 waitingForm = New Z01I01V01.WaitingForm(Me)
@@ -349,7 +346,6 @@ Partial Public Class BackupRestoreForm
             waitingForm.ShowDialog()
             ' The record is read again to show the last backup time written by the backup.
             Dim Drow As DataRow = Entity.T070MstBkupRestore.FindByPrimaryKey
-            Drow = Entity.T070MstBkupRestore.FindByPrimaryKey
             If Not Drow Is Nothing Then
                 Me.lblDateTime.Text = Utility.Core.ReplaceNullValueAsString(Drow.Item("last_backup_ymd"), "")
             End If
@@ -367,7 +363,7 @@ Partial Public Class BackupRestoreForm
     Public Overrides Function ProcessWithWaitingForm(ByVal argWaitingForm As Z01I01V01.WaitingForm) As Boolean
         Try
             ' When there is no member ID, the restore path always runs, whatever tab is selected.
-            If jp.pelrora.LabelPrintClient.Z01I01V01.Configuration.SystemContext.ComMemberID Is Nothing Then Tab = Tab_Status.Tab02Selected
+            If Configuration.SystemContext.ComMemberID Is Nothing Then Tab = Tab_Status.Tab02Selected
             If Tab = Tab_Status.Tab01Selected Then
                 If Not Biz.BizCommon.BackUpDatabase(fnc.GetCondition()) Then Return False
 
