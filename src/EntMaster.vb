@@ -59,8 +59,6 @@ Public Class EntMaster
     ''' <remarks></remarks>
     Public Function GetDBConnection() As DataTable
 
-        Dim dr As DataRow = Nothing
-
         Dim result As New DataTable
         Dim accessor As PreparedQuery = Nothing
         Dim sql As New Text.StringBuilder

@@ -29,14 +29,13 @@ Public Class EntT070MemberDic
     Public Function GetMemberData() As DataTable
 
         Dim result As New DataTable
-        Dim row As DataRow = Nothing
 
         Dim accessor As PreparedQuery = Nothing
         Dim sql As Text.StringBuilder = New Text.StringBuilder
 
         Try
             ' SQL作成
-            Dim wkOneDayBeforeSql As String = SqlHelper.ConvertSqlDataToLng()
+            Dim wkTodaySql As String = SqlHelper.ConvertSqlDataToLng()
 
             sql.Append(" SELECT                            ")
             sql.Append("	    com_member_id	      	      ")
@@ -67,8 +66,8 @@ Public Class EntT070MemberDic
             sql.Append(" AND com_pc_id = " & SqlHelper.GetSqlCharForString(SystemContext.ComPcID))
             ' Both bounds are inclusive: a row matches when apl_stt_ymd <= date <=
             ' apl_tmt_ymd, so a period ending on that day still counts.
-            sql.Append(" AND T070MemberDic.apl_stt_ymd <=" & wkOneDayBeforeSql & "")
-            sql.Append(" AND T070MemberDic.apl_tmt_ymd >=" & wkOneDayBeforeSql & "")
+            sql.Append(" AND T070MemberDic.apl_stt_ymd <=" & wkTodaySql & "")
+            sql.Append(" AND T070MemberDic.apl_tmt_ymd >=" & wkTodaySql & "")
 
             ' SQL実行・結果返却
             accessor = DataAccess.GetInstance.CreatePreparedQuery(sql.ToString)

@@ -26,7 +26,6 @@ Public Class EntT070TsuisekiNo
     ''' <remarks></remarks>
     Public Sub UpdateTsuisekiNo()
 
-        Dim dt As New DataTable
         Dim accessor As PreparedQuery = Nothing
         Dim sql As Text.StringBuilder = New Text.StringBuilder
 
