@@ -1,5 +1,4 @@
 Imports jp.pelrora.LabelPrintClient.Z01I01V01.Utility
-Imports jp.pelrora.LabelPrintClient.Z01I01V01.Core
 Imports jp.pelrora.LabelPrintClient.Z01I01V01.Configuration
 Imports C1.C1Zip
 
