@@ -497,7 +497,7 @@ Public Class BackupRestoreService
     Public Function WriteRestoreBatchFile(ByVal argFilename As String) As Boolean
 
         ' データベースのバックアップファイルの作成
-        Dim RestoreText, AddText1, AddText2, AddText3, AddText4, SqlServerDBPath As String
+        Dim RestoreText, AddText1, AddText2, AddText3, AddText4 As String
         Dim strSqlServerCatalog, strSqlServerPasswd, strSqlServerUserID As String
         Dim strSqlServerDataSource, SQLtextName As String
 
@@ -506,7 +506,6 @@ Public Class BackupRestoreService
         AddText2 = ""
         AddText3 = ""
         AddText4 = ""
-        SqlServerDBPath = ""
         strSqlServerCatalog = ""
         strSqlServerPasswd = ""
         strSqlServerUserID = ""
